@@ -1,0 +1,60 @@
+Public Class frmSettings
+    Private Sub frmSettings_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+
+        ' With no stored choice the bundled 001.png is used. FromFile keeps the file locked while
+        ' the image lives.
+        Dim a As String = RegKey.BGImage
+        If RegKey.BGImage <> "" Then
+            Me.BackgroundImage = Image.FromFile(a)
+        Else
+            Me.BackgroundImage = Image.FromFile(Application.StartupPath & "\images\bg\001.png")
+        End If
+        lblMac.Text = Core.getMacAddress
+        lblSerial.Text = Core.getSerialNumber
+        lblPINCode.Text = RegKey.PINCode
+        lblExpiry.Text = Core.LastLoginMessage
+        Panel1.Visible = True
+        FlowLayoutPanel1.Visible = False
+
+        Dim files() As String
+
+        ' The bg folder must exist. Every file is listed, and FromFile throws on one that is not
+        ' an image.
+        files = IO.Directory.GetFiles(Application.StartupPath & "\images\bg\")
+
+        Dim f As String
+        For Each f In files
+
+            Dim Btn2 As New RadioButton
+            Btn2.AutoSize = False
+            Btn2.Size = New Size(120, 80)
+            Btn2.Text = ""
+
+            Btn2.Appearance = Appearance.Button
+            Btn2.Tag = f
+            Btn2.BackgroundImage = Image.FromFile(f)
+            ' Bound to Click, so it also runs when the selected button is pressed again.
+            AddHandler Btn2.Click, AddressOf Me.RadioButton1_CheckedChanged
+            FlowLayoutPanel1.Controls.Add(Btn2)
+        Next
+    End Sub
+    Private Sub ListBox1_SelectedIndexChanged_1(sender As Object, e As EventArgs) Handles ListBox1.SelectedIndexChanged
+        ' Index 0 is Account Info. Any other index, including -1, shows the picker.
+        If ListBox1.SelectedIndex = 0 Then
+            Panel1.Visible = True
+            FlowLayoutPanel1.Visible = False
+        Else
+            Panel1.Visible = False
+            FlowLayoutPanel1.Visible = True
+        End If
+    End Sub
+
+    Private Sub RadioButton1_CheckedChanged(sender As Object, e As EventArgs)
+        Dim btn As RadioButton = DirectCast(sender, RadioButton)
+        Dim a As String = CStr(btn.Tag)
+        ' Saved first, so the choice persists even if a load below throws.
+        RegKey.BGImage = a
+        Me.BackgroundImage = Image.FromFile(a)
+        frmMain.BackgroundImage = Image.FromFile(a)
+    End Sub
+End Class
