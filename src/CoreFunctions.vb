@@ -296,18 +296,26 @@ Public Class CoreFunctions
         End If
         Return Path.GetFullPath(filePath).StartsWith(basePath, StringComparison.OrdinalIgnoreCase)
     End Function
+    Public Function InFavorite(ByVal ID As String, ByVal Type As String) As Boolean
+        If Type = "LIVE" Then
+            Return RegKey.FavoriteLive(ID) <> ""
+        ElseIf Type = "VOD" Then
+            Return RegKey.FavoriteVOD(ID) <> ""
+        End If
+        Return False
+    End Function
     Public Sub FavoriteDel(ByVal ID As String, ByVal Type As String)
         If Type = "LIVE" Then
             RegKey.FavoriteLiveDel(ID)
         ElseIf Type = "VOD" Then
-            RegKey.FavoriteLiveDel(ID)
+            RegKey.FavoriteVODDel(ID)
         End If
     End Sub
     Public Sub FavoriteAdd(ByVal ID As String, ByVal Type As String)
         If Type = "LIVE" Then
             RegKey.FavoriteLiveAdd(ID)
         ElseIf Type = "VOD" Then
-            RegKey.FavoriteLiveAdd(ID)
+            RegKey.FavoriteVODAdd(ID)
         End If
     End Sub
 End Class
