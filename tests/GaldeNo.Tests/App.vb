@@ -14,9 +14,31 @@ Public Module App
     Public ReadOnly Requests As New List(Of String)
     Private Portals As New List(Of Process)
     Private UiThread As Thread
+    Private ReadOnly Runs As New Concurrent.BlockingCollection(Of Action)
+    Private ReadOnly Running As New ManualResetEvent(True)
 
-    Public Sub StartPortals()
+    ''' <summary>
+    ''' Starts the portal stand-ins and the thread that every run of the program uses: it makes the
+    ''' first control, and Mono posts the BackgroundWorkers' completions to that thread.
+    ''' </summary>
+    Public Sub Prepare()
         If Portals.Count > 0 Then Return
+        Running.Reset()
+        UiThread = New Thread(Sub()
+                                  Call New Control().CreateControl()
+                                  Running.Set()
+                                  For Each run As Action In Runs.GetConsumingEnumerable()
+                                      Try
+                                          run()
+                                      Finally
+                                          Running.Set()
+                                      End Try
+                                  Next
+                              End Sub)
+        UiThread.SetApartmentState(ApartmentState.STA)
+        UiThread.IsBackground = True
+        UiThread.Start()
+        Running.WaitOne()
         For Each args As String In {PortalPort & " 1", UpdatePortalPort & " 2"}
             Dim p As New Process
             p.StartInfo = New ProcessStartInfo("mono", "Portal.exe " & args) With {.UseShellExecute = False, .RedirectStandardOutput = True}
@@ -41,31 +63,35 @@ Public Module App
     End Function
 
     ''' <summary>Starts the program through mdlMain.main with a new activation window.</summary>
-    Public Sub Start(Optional ByVal waitForWindow As Boolean = True)
-        StartPortals()
-        UiThread = New Thread(Sub()
-                                  Activate = New frmActivate
-                                  main()
-                              End Sub)
-        UiThread.SetApartmentState(ApartmentState.STA)
-        UiThread.Start()
-        If waitForWindow Then
-            WaitUntil(Function() Activate IsNot Nothing AndAlso Activate.IsHandleCreated AndAlso Activate.Visible)
-            ' Timer1 activates the stored PIN 500 ms after the window opens.
-            WaitUntil(Function() Ui(Function() Not Activate.Timer1.Enabled AndAlso Not Activate.bgwActivate.IsBusy AndAlso Activate.txtPIN.Enabled))
-        End If
+    Public Sub Start()
+        RunMain()
+        WaitUntil(Function() Activate IsNot Nothing AndAlso Activate.IsHandleCreated AndAlso Activate.Visible)
+        ' Timer1 activates the stored PIN 500 ms after the window opens. (Windows Forms state is
+        ' read from this thread: a stream of Invoke calls keeps Mono's timers from firing.)
+        WaitUntil(Function() Not Activate.Timer1.Enabled AndAlso Not Activate.bgwActivate.IsBusy AndAlso Activate.txtPIN.Enabled)
+    End Sub
+
+    ''' <summary>Runs mdlMain.main with a new activation window on the program's thread.</summary>
+    Public Sub RunMain()
+        Running.Reset()
+        Runs.Add(Sub()
+                     Activate = New frmActivate
+                     main()
+                     ' Mono's Application.Exit outside a message loop leaves a quit message that would
+                     ' end the next run at once.
+                     Application.DoEvents()
+                 End Sub)
     End Sub
 
     Public Function Ended() As Boolean
-        Return UiThread Is Nothing OrElse UiThread.Join(15000)
+        Return Running.WaitOne(15000)
     End Function
 
     Public Sub Quit()
-        If UiThread IsNot Nothing AndAlso UiThread.IsAlive Then
+        If Not Running.WaitOne(0) Then
             Ui(Sub() Application.Exit())
             Assert.True(Ended(), "the program did not end")
         End If
-        UiThread = Nothing
     End Sub
 
     Public Sub Ui(ByVal a As Action)
@@ -80,11 +106,23 @@ Public Module App
         Return Ui(Function() Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible))
     End Function
 
+    ''' <summary>Waits for a message box, closes it and returns its text.</summary>
+    Public Function CloseMessageBox() As String
+        Dim box As Form = Nothing
+        WaitUntil(Function()
+                      box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name.Contains("MessageBox"))
+                      Return box IsNot Nothing AndAlso box.Visible
+                  End Function)
+        Dim text As String = CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
+        box.Invoke(Sub() box.Close())
+        Return text
+    End Function
+
     Public Sub WaitUntil(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 20)
         Dim until As Date = Now.AddSeconds(seconds)
         Do Until condition()
             Assert.True(Now < until, "timed out")
-            Thread.Sleep(50)
+            Thread.Sleep(100)
         Loop
     End Sub
 End Module

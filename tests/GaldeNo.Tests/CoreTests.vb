@@ -1,7 +1,10 @@
 Public Class CoreTests
+    Public Sub New()
+        Prepare()
+    End Sub
+
     <Fact>
     Public Sub FavouritesToggleWithinTheirOwnDivision()
-        StartPortals()
         For Each item In {({"9101", "LIVE", "VOD"}), ({"9501", "VOD", "LIVE"})}
             Core.FavoriteAdd(item(0), item(1))
             Assert.True(Core.InFavorite(item(0), item(1)))
@@ -13,7 +16,6 @@ Public Class CoreTests
 
     <Fact>
     Public Sub SoundSetsTheMixerLevel()
-        StartPortals()
         Dim snd As New Sound
         snd.SetVolume(30)
         Assert.Equal("30", IO.File.ReadAllLines("/tmp/galdeno-mixer.txt")(0))
