@@ -38,19 +38,20 @@ Public Class frmMain
         ' missing. Image.FromFile keeps the file open while the image is in use.
         If RegKey.BGImage <> "" Then
             If File.Exists(ImagePath) Then
-                Me.BackgroundImage = Image.FromFile(ImagePath)
+                Me.BackgroundImage = Image.FromFile(ImagePath.Replace("\", IO.Path.DirectorySeparatorChar))
             Else
                 If File.Exists(Application.StartupPath & "\images\bg\001.png") Then
-                    Me.BackgroundImage = Image.FromFile(Application.StartupPath & "\images\bg\001.png")
+                    Me.BackgroundImage = Image.FromFile((Application.StartupPath & "\images\bg\001.png").Replace("\", IO.Path.DirectorySeparatorChar))
                 End If
             End If
         Else
             If File.Exists(Application.StartupPath & "\images\bg\001.png") Then
-                Me.BackgroundImage = Image.FromFile(Application.StartupPath & "\images\bg\001.png")
+                Me.BackgroundImage = Image.FromFile((Application.StartupPath & "\images\bg\001.png").Replace("\", IO.Path.DirectorySeparatorChar))
             End If
         End If
 
         Call LayoutCategory()
+        Timer1.Enabled = True
 
         ' This is a toggle, so the starting mode depends on the border style loaded from
         ' resources.
@@ -629,6 +630,9 @@ Public Class frmMain
         If Figure.BackColor <> Color.Black Then Figure.BackColor = Color.Transparent
         ' Auto-hide only restarts while something is playing.
         If Player.IsPlaying Then Timer2.Enabled = True
+    End Sub
+    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
+        If Not bgwReLogin.IsBusy Then bgwReLogin.RunWorkerAsync()
     End Sub
     Private Sub bgwReLogin_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bgwReLogin.DoWork
         Core.GenerateActivateURL()

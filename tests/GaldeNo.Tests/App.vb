@@ -89,6 +89,10 @@ Public Module App
 
     Public Sub Quit()
         If Not Running.WaitOne(0) Then
+            ' A dialog that a failed test left open would keep the program from ending.
+            For Each dialog In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).Reverse().ToList()
+                dialog.Invoke(Sub() dialog.Close())
+            Next
             Ui(Sub() Application.Exit())
             Assert.True(Ended(), "the program did not end")
         End If
@@ -102,8 +106,44 @@ Public Module App
         Return CType(Activate.Invoke(f), T)
     End Function
 
+    ''' <summary>The visible form of that type (read from this thread, see Start).</summary>
     Public Function OpenForm(Of T As Form)() As T
-        Return Ui(Function() Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible))
+        Return Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible AndAlso Not f.IsDisposed)
+    End Function
+
+    Public Function WaitForForm(Of T As Form)() As T
+        WaitUntil(Function() OpenForm(Of T)() IsNot Nothing)
+        Ui(Sub() Return) ' its Load is done once the program's thread answers
+        Return OpenForm(Of T)()
+    End Function
+
+    ''' <summary>
+    ''' Starts the program and goes behind the activation, which the portal stand-in refuses: the
+    ''' result layout is shown and Enter pressed. Returns once the main window has its lists and logos.
+    ''' </summary>
+    Public Function EnterMain() As frmMain
+        Lists2 = New Object(1) {}
+        Start()
+        Ui(Sub()
+               Activate.ShowResultLayout()
+               Activate.bttEnter.PerformClick()
+           End Sub)
+        WaitUntil(Function() OpenForm(Of frmMain)() IsNot Nothing AndAlso Lists2(0) IsNot Nothing)
+        Dim main As frmMain = OpenForm(Of frmMain)()
+        WaitUntil(Function() main.flpnlList.Controls.Count > 0 AndAlso Not main.bgwLoadImages.IsBusy)
+        Return main
+    End Function
+
+    ''' <summary>Clicks a control as a person would, and waits until its handlers are done.</summary>
+    Public Sub Click(ByVal control As Control)
+        Dim done As IAsyncResult = Open(control)
+        WaitUntil(Function() done.IsCompleted)
+    End Sub
+
+    ''' <summary>Clicks a control that opens a dialog, which stays open.</summary>
+    Public Function Open(ByVal control As Control) As IAsyncResult
+        Dim onClick = GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return Activate.BeginInvoke(Sub() onClick.Invoke(control, {EventArgs.Empty}))
     End Function
 
     ''' <summary>Waits for a message box, closes it and returns its text.</summary>
@@ -126,3 +166,17 @@ Public Module App
         Loop
     End Sub
 End Module
+
+''' <summary>A test of the program: it is ended, and the portal stand-in used again, after each test.</summary>
+Public MustInherit Class ProgramTest
+    Implements IDisposable
+
+    Public Sub New()
+        Prepare()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Quit()
+        UsePortal(PortalPort)
+    End Sub
+End Class

@@ -1,7 +1,5 @@
 Public Class CoreTests
-    Public Sub New()
-        Prepare()
-    End Sub
+    Inherits ProgramTest
 
     <Fact>
     Public Sub FavouritesToggleWithinTheirOwnDivision()

@@ -1,16 +1,7 @@
 Imports System.IO
 
 Public Class StartTests
-    Implements IDisposable
-
-    Public Sub New()
-        Prepare()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Quit()
-        UsePortal(PortalPort)
-    End Sub
+    Inherits ProgramTest
 
     <Fact>
     Public Sub StartMakesTheFoldersAndShowsTheActivationWindow()
