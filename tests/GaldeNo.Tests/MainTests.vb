@@ -89,6 +89,7 @@ Public Class MainTests
         For Each id In {"101", "102", "103"}
             Assert.True(File.Exists(Path.Combine(Application.StartupPath, "images", "live", id & ".jpg")))
         Next
+        Threading.Thread.Sleep(500) ' the portal's log of the downloads is read as it comes
         Dim downloads As Integer = RequestCount("/logos/live/")
         Click(main.pnlCats.Controls.OfType(Of Label)().First())
         WaitUntil(Function() Not main.bgwLoadImages.IsBusy)

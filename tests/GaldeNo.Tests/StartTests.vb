@@ -79,9 +79,11 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub ResetBringsBackTheStoredPin()
+    Public Sub StoredPinIsActivatedByItselfAndResetBringsItBack()
         RegKey.PINCode = "5555"
+        Dim sent As Integer = RequestCount("Activate.php?a=5555&")
         Start()
+        WaitUntil(Function() RequestCount("Activate.php?a=5555&") = sent + 1, 5)
         Ui(Sub()
                Activate.ShowResultLayout()
                Activate.txtPIN.Text = "999"
