@@ -290,11 +290,11 @@ Public Class CoreFunctions
     End Function
 
     Private Function IsInsideFolder(ByVal baseFolder As String, ByVal filePath As String) As Boolean
-        Dim basePath As String = Path.GetFullPath(baseFolder.Replace("\", Path.DirectorySeparatorChar))
+        Dim basePath As String = Path.GetFullPath(baseFolder)
         If Not basePath.EndsWith(Path.DirectorySeparatorChar.ToString()) Then
             basePath &= Path.DirectorySeparatorChar.ToString()
         End If
-        Return Path.GetFullPath(filePath.Replace("\", Path.DirectorySeparatorChar)).StartsWith(basePath, StringComparison.OrdinalIgnoreCase)
+        Return Path.GetFullPath(filePath).StartsWith(basePath, StringComparison.OrdinalIgnoreCase)
     End Function
     Public Function InFavorite(ByVal ID As String, ByVal Type As String) As Boolean
         If Type = "LIVE" Then
