@@ -89,10 +89,6 @@ Public Module App
 
     Public Sub Quit()
         If Not Running.WaitOne(0) Then
-            ' A dialog that a failed test left open would keep the program from ending.
-            For Each dialog In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).Reverse().ToList()
-                dialog.Invoke(Sub() dialog.Close())
-            Next
             Ui(Sub() Application.Exit())
             Assert.True(Ended(), "the program did not end")
         End If
