@@ -270,7 +270,7 @@ Public Class CoreFunctions
                 Return True
             Else
                 If File.Exists(ImageFileName) Then
-                    pb.Image = Image.FromFile(ImageFileName.Replace("\", IO.Path.DirectorySeparatorChar))
+                    pb.Image = ImageFromFile(ImageFileName)
                     Return True
                 Else
                     If Not ImageServerPath.ToLower().StartsWith("http://") Then
@@ -289,6 +289,13 @@ Public Class CoreFunctions
         End Try
     End Function
 
+    ''' <summary>
+    ''' Image.FromFile with the path's "\" turned into this system's separator (MONO_IOMAP does
+    ''' not reach Image.FromFile; on Windows the path stays as it is).
+    ''' </summary>
+    Public Function ImageFromFile(ByVal FileName As String) As Image
+        Return Image.FromFile(FileName.Replace("\", Path.DirectorySeparatorChar))
+    End Function
     Private Function IsInsideFolder(ByVal baseFolder As String, ByVal filePath As String) As Boolean
         Dim basePath As String = Path.GetFullPath(baseFolder)
         If Not basePath.EndsWith(Path.DirectorySeparatorChar.ToString()) Then

@@ -38,15 +38,15 @@ Public Class frmMain
         ' missing. Image.FromFile keeps the file open while the image is in use.
         If RegKey.BGImage <> "" Then
             If File.Exists(ImagePath) Then
-                Me.BackgroundImage = Image.FromFile(ImagePath.Replace("\", IO.Path.DirectorySeparatorChar))
+                Me.BackgroundImage = Core.ImageFromFile(ImagePath)
             Else
                 If File.Exists(Application.StartupPath & "\images\bg\001.png") Then
-                    Me.BackgroundImage = Image.FromFile((Application.StartupPath & "\images\bg\001.png").Replace("\", IO.Path.DirectorySeparatorChar))
+                    Me.BackgroundImage = Core.ImageFromFile(Application.StartupPath & "\images\bg\001.png")
                 End If
             End If
         Else
             If File.Exists(Application.StartupPath & "\images\bg\001.png") Then
-                Me.BackgroundImage = Image.FromFile((Application.StartupPath & "\images\bg\001.png").Replace("\", IO.Path.DirectorySeparatorChar))
+                Me.BackgroundImage = Core.ImageFromFile(Application.StartupPath & "\images\bg\001.png")
             End If
         End If
 

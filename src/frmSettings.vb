@@ -5,9 +5,9 @@ Public Class frmSettings
         ' the image lives.
         Dim a As String = RegKey.BGImage
         If RegKey.BGImage <> "" Then
-            Me.BackgroundImage = Image.FromFile(a.Replace("\", IO.Path.DirectorySeparatorChar))
+            Me.BackgroundImage = Core.ImageFromFile(a)
         Else
-            Me.BackgroundImage = Image.FromFile((Application.StartupPath & "\images\bg\001.png").Replace("\", IO.Path.DirectorySeparatorChar))
+            Me.BackgroundImage = Core.ImageFromFile(Application.StartupPath & "\images\bg\001.png")
         End If
         lblMac.Text = Core.getMacAddress
         lblSerial.Text = Core.getSerialNumber
@@ -32,7 +32,7 @@ Public Class frmSettings
 
             Btn2.Appearance = Appearance.Button
             Btn2.Tag = f
-            Btn2.BackgroundImage = Image.FromFile(f.Replace("\", IO.Path.DirectorySeparatorChar))
+            Btn2.BackgroundImage = Core.ImageFromFile(f)
             ' Bound to Click, so it also runs when the selected button is pressed again.
             AddHandler Btn2.Click, AddressOf Me.RadioButton1_CheckedChanged
             FlowLayoutPanel1.Controls.Add(Btn2)
@@ -54,7 +54,7 @@ Public Class frmSettings
         Dim a As String = CStr(btn.Tag)
         ' Saved first, so the choice persists even if a load below throws.
         RegKey.BGImage = a
-        Me.BackgroundImage = Image.FromFile(a.Replace("\", IO.Path.DirectorySeparatorChar))
-        frmMain.BackgroundImage = Image.FromFile(a.Replace("\", IO.Path.DirectorySeparatorChar))
+        Me.BackgroundImage = Core.ImageFromFile(a)
+        frmMain.BackgroundImage = Core.ImageFromFile(a)
     End Sub
 End Class
