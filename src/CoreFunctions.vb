@@ -36,7 +36,12 @@ Public Class CoreFunctions
         Dim request As HttpWebRequest = WebRequest.Create(webAddress)
         request.Credentials = CredentialCache.DefaultCredentials
         request.UserAgent = "Windows App AutoUpdate"
-        response = request.GetResponse()
+        Try
+            response = request.GetResponse()
+        Catch ex As WebException
+            ' Update server out of reach: the program starts without updating.
+            Exit Sub
+        End Try
         Dim dataStream As Stream = response.GetResponseStream()
         Dim reader As New StreamReader(dataStream)
         AppVersionResult = reader.ReadToEnd()
@@ -200,7 +205,7 @@ Public Class CoreFunctions
         Return result
     End Function
 
-    Public Function GetList(Optional ByVal RequestedPage As String = "chanelsList") As Object
+    Public Function GetList(Optional ByVal RequestedPage As String = "channelsList") As Object
         Dim result(1) As Object
         Dim response As HttpWebResponse = Nothing
         Dim ResponseText As String = ""

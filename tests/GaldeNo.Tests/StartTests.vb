@@ -30,6 +30,10 @@ Public Class StartTests
             Assert.True(Ended())
             WaitUntil(Function() File.Exists(marker))
             Assert.False(Activate.IsHandleCreated)
+            ' With the update server out of reach the program starts without updating.
+            UsePortal(DeadPort)
+            Core = New CoreFunctions
+            Assert.False(Core.MustUpdate)
         Finally
             Core = saved
         End Try
