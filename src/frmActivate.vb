@@ -67,7 +67,7 @@ Public Class frmActivate
             lblMessage.Text = "Activating your account. Please wait ..."
             ShowActivatingLayout()
             'Use background for more faster
-            bgwActivate.RunWorkerAsync()
+            bgwActivate.RunWorkerAsync(txtPIN.Text)
 
         Else
             lblMessage.Text = "Please enter PIN Cocde to activate your GaldeNo TV"
@@ -89,7 +89,7 @@ Public Class frmActivate
         bttReset.Enabled = False
         picLoading.Image = My.Resources.loadingw
         lblMessage.Text = "Getting things ready! Almost done ..."
-        bgwRun.RunWorkerAsync()
+        bgwRun.RunWorkerAsync(txtPIN.Text)
 
     End Sub
 
@@ -101,8 +101,8 @@ Public Class frmActivate
     End Sub
 
     Private Sub bgwActivate_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bgwActivate.DoWork
-        ' txtPIN is disabled before this worker starts, so the PIN read here is the one submitted.
-        Core.PIN_Code = txtPIN.Text
+        ' The PIN submitted is handed in by bttActivate_Click, as a worker reads no control.
+        Core.PIN_Code = e.Argument
         Core.GenerateActivateURL()
         e.Result = Core.ActivatePIN()
 
@@ -135,7 +135,7 @@ Public Class frmActivate
     Private Sub bgwRun_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bgwRun.DoWork
         'Check Register and run
 
-        Core.PIN_Code = txtPIN.Text
+        Core.PIN_Code = e.Argument
         Core.GenerateRunURL("channelsList")
         e.Result = Core.GetList("channelsList")
 
@@ -157,7 +157,7 @@ Public Class frmActivate
             ' The main window opens before the movie catalogue arrives, so Lists2 stays unset
             ' until bgwRun2 completes.
             frmMain.Show()
-            bgwRun2.RunWorkerAsync()
+            bgwRun2.RunWorkerAsync(txtPIN.Text)
             Me.Hide()
         End If
 
@@ -167,7 +167,7 @@ Public Class frmActivate
     Private Sub bgwRun2_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bgwRun2.DoWork
         'Check Register and run
 
-        Core.PIN_Code = txtPIN.Text
+        Core.PIN_Code = e.Argument
         Core.GenerateRunURL("vodMovieList")
         e.Result = Core.GetList("vodMovieList")
 
