@@ -64,6 +64,7 @@ Public Class frmMain
 
     End Sub
     Private Sub bttLive_Click(sender As Object, e As EventArgs) Handles bttLive.Click
+        If DontChange Then Exit Sub
         SessionPasswordDone = False
         ' Playback is stopped only when leaving VOD. Staying in live leaves the current stream as
         ' it is.
@@ -86,6 +87,10 @@ Public Class frmMain
         pnlChannels.SuspendLayout()
         cmbCats.SuspendLayout()
         flpnlList.SuspendLayout()
+        ' Disposing takes a control out of its panel and lets its window handle go.
+        For Each Old As Control In pnlCats.Controls.Cast(Of Control).Concat(pnlChannels.Controls.Cast(Of Control)).Concat(flpnlList.Controls.Cast(Of Control)).ToArray()
+            Old.Dispose()
+        Next
         pnlCats.Controls.Clear()
         pnlChannels.Controls.Clear()
         flpnlList.Controls.Clear()
@@ -125,10 +130,13 @@ Public Class frmMain
         flpnlList.ResumeLayout()
     End Sub
     Private Sub CatLink_Click(sender As Object, e As EventArgs)
+        If DontChange Then Exit Sub
         Player.Stop()
         SessionPasswordDone = False
         ' Setting cmbCats.Text below raises SelectedIndexChanged. This flag stops that handler
         ' from calling back into this method, and it is cleared again once the tiles are built.
+        ' Until then, a category or division clicked while the build lets events through is not
+        ' taken either.
         DontChange = True
 
 
@@ -188,6 +196,10 @@ Public Class frmMain
         lstChanIDs.SuspendLayout()
         pnlChannels.SuspendLayout()
 
+        ' Disposing takes a control out of its panel and lets its window handle go.
+        For Each Old As Control In flpnlList.Controls.Cast(Of Control).Concat(pnlChannels.Controls.Cast(Of Control)).ToArray()
+            Old.Dispose()
+        Next
         flpnlList.Controls.Clear()
         lstChanIDs.Items.Clear()
         pnlChannels.Controls.Clear()
@@ -197,8 +209,8 @@ Public Class frmMain
 
 
         For Each Data As Object In CurList(1)
-            ' Keeps the window painting while many tiles are built, but other queued events can
-            ' also run here.
+            ' Keeps the window painting while many tiles are built; other queued events can also
+            ' run here, but DontChange keeps clicks on categories and divisions out.
             Application.DoEvents()
             If CurDiv = "LIVE" Then
                 CatTag = "tv_categories"
@@ -326,13 +338,14 @@ Public Class frmMain
         PBar.Step = 1
         PBar.Value = 0
         DontChange = False
-        ' If an earlier logo run is still busy, no new run starts, so the new tiles get no logos
-        ' from this call.
+        ' If the earlier logo run, cancelled above, is still busy, it starts again for these tiles
+        ' when it ends.
         If Not bgwLoadImages.IsBusy Then
-            bgwLoadImages.RunWorkerAsync()
+            bgwLoadImages.RunWorkerAsync(LogoRunState())
         End If
     End Sub
     Private Sub bttVod_Click(sender As Object, e As EventArgs) Handles bttVod.Click
+        If DontChange Then Exit Sub
         SessionPasswordDone = False
         ' Playback is stopped only when leaving live.
         If CurDiv = "LIVE" Then Player.Stop()
@@ -523,8 +536,17 @@ Public Class frmMain
     Dim snd As New Sound
 
     ''' <summary>
-    ''' Runs on the worker thread. For each tile panel, it finds the PictureBox whose Tag equals an
-    ''' item id in the current category and loads the icon (live) or poster (VOD) for it.
+    ''' The tile panels, items, category and division that a logo run works on, taken on the UI
+    ''' thread, which clears and replaces its own while the run goes on.
+    ''' </summary>
+    Private Function LogoRunState() As Object()
+        Return New Object() {flpnlList.Controls.Cast(Of Control).ToArray(), CurList(1), CurCatID, CurDiv}
+    End Function
+
+    ''' <summary>
+    ''' Runs on the worker thread. For each tile panel handed in (LogoRunState), it finds the
+    ''' PictureBox whose Tag equals an item id in that category and loads the icon (live) or poster
+    ''' (VOD) for it, until the run is cancelled.
     ''' </summary>
     Private Sub bgwLoadImages_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bgwLoadImages.DoWork
         Dim Data As Object
@@ -533,7 +555,8 @@ Public Class frmMain
         Dim CatTag As String = ""
         Dim CatID As String = ""
         Dim FieldTag As String = ""
-        If CurDiv = "LIVE" Then
+        Dim Tiles() As Control = e.Argument(0), Items As Object = e.Argument(1), RunCatID As String = e.Argument(2), RunDiv As String = e.Argument(3)
+        If RunDiv = "LIVE" Then
             CatTag = "tv_categories"
             CatID = "tv_category_id"
             FieldTag = "icon_url"
@@ -544,16 +567,18 @@ Public Class frmMain
         End If
 
 
-        For Each ctrl As Control In flpnlList.Controls
+        For Each ctrl As Control In Tiles
+            ' CatLink_Click cancels the run before it replaces the tiles.
+            If bgwLoadImages.CancellationPending Then Exit For
             If TypeOf ctrl Is Panel Then
                 PictureDone = False
                 For Each Pan As Control In ctrl.Controls
                     If TypeOf Pan Is PictureBox Then
-                        For Each Data In CurList(1)
-                            If Data(CatTag)(0)(CatID) = CurCatID Then
+                        For Each Data In Items
+                            If Data(CatTag)(0)(CatID) = RunCatID Then
                                 If Data("id") = Pan.Tag Then
 
-                                    Call Core.LoadImage(Pan, Data(FieldTag), CurDiv, Data("id"), False)
+                                    Call Core.LoadImage(Pan, Data(FieldTag), RunDiv, Data("id"), False)
                                     PictureDone = True
                                     bgwLoadImages.ReportProgress(1)
                                     Exit For
@@ -567,15 +592,24 @@ Public Class frmMain
                 Next
             End If
         Next
+        ' Also when the cancel came after the last tile, so that the new tiles get a run.
+        e.Cancel = bgwLoadImages.CancellationPending
 
     End Sub
 
     Private Sub bgwLoadImages_ProgressChanged(sender As Object, e As System.ComponentModel.ProgressChangedEventArgs) Handles bgwLoadImages.ProgressChanged
-        ' One step per ReportProgress(1) call from DoWork.
-        PBar.Value += 1
+        ' One step per ReportProgress(1) call from DoWork. A cancelled run may still report after
+        ' the bar was set for fewer tiles.
+        If PBar.Value < PBar.Maximum Then PBar.Value += 1
     End Sub
 
     Private Sub bgwLoadImages_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwLoadImages.RunWorkerCompleted
+        ' A run cancelled by CatLink_Click starts again for the tiles it built, unless a build is
+        ' still under way (that build starts its own run).
+        If e.Cancelled AndAlso Not DontChange Then
+            bgwLoadImages.RunWorkerAsync(LogoRunState())
+            Exit Sub
+        End If
         PBar.Visible = False
         lblLoading.Visible = False
     End Sub

@@ -4,11 +4,14 @@ Public Class frmSettings
         ' With no stored choice the bundled 001.png is used. FromFile keeps the file locked while
         ' the image lives.
         Dim a As String = RegKey.BGImage
+        Dim Shown As Image = Me.BackgroundImage
         If RegKey.BGImage <> "" Then
             Me.BackgroundImage = Core.ImageFromFile(a)
         Else
             Me.BackgroundImage = Core.ImageFromFile(Application.StartupPath & "\images\bg\001.png")
         End If
+        ' The image of the last showing is let go.
+        Shown?.Dispose()
         lblMac.Text = Core.getMacAddress
         lblSerial.Text = Core.getSerialNumber
         lblPINCode.Text = RegKey.PINCode
@@ -22,6 +25,11 @@ Public Class frmSettings
         ' an image.
         files = IO.Directory.GetFiles(Application.StartupPath & "\images\bg\")
 
+        ' The dialog is loaded again on each showing: the thumbnails of the last one are let go.
+        For Each Old As Control In FlowLayoutPanel1.Controls.Cast(Of Control).ToArray()
+            Old.BackgroundImage.Dispose()
+            Old.Dispose()
+        Next
         Dim f As String
         For Each f In files
 
@@ -54,7 +62,11 @@ Public Class frmSettings
         Dim a As String = CStr(btn.Tag)
         ' Saved first, so the choice persists even if a load below throws.
         RegKey.BGImage = a
+        Dim Shown() As Image = {Me.BackgroundImage, frmMain.BackgroundImage}
         Me.BackgroundImage = Core.ImageFromFile(a)
         frmMain.BackgroundImage = Core.ImageFromFile(a)
+        ' The images shown before are let go, with the files they keep locked.
+        Shown(0).Dispose()
+        Shown(1)?.Dispose()
     End Sub
 End Class

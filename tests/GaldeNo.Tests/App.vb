@@ -11,6 +11,9 @@ Public Module App
     Public Const PortalPort As Integer = 8652
     Public Const UpdatePortalPort As Integer = 8653
     Public Const DeadPort As Integer = 8659
+    ''' <summary>Takes each connection and closes it half a second later, answering nothing.</summary>
+    Public Const SlowPort As Integer = 8658
+    Public ReadOnly SlowPortTaken As New AutoResetEvent(False)
     Public ReadOnly Requests As New List(Of String)
     Private Portals As New List(Of Process)
     Private UiThread As Thread
@@ -48,6 +51,18 @@ Public Module App
             Portals.Add(p)
         Next
         AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() Portals.ForEach(Sub(p) p.Kill())
+        Dim slow As New Sockets.TcpListener(IPAddress.Loopback, SlowPort)
+        slow.Start()
+        Call New Thread(Sub()
+                            Do
+                                Dim client As Sockets.TcpClient = slow.AcceptTcpClient()
+                                SlowPortTaken.Set()
+                                ThreadPool.QueueUserWorkItem(Sub()
+                                                                 Thread.Sleep(500)
+                                                                 client.Close()
+                                                             End Sub)
+                            Loop
+                        End Sub) With {.IsBackground = True}.Start()
         WaitUntil(Function() Requests.Count >= 2)
         UsePortal(PortalPort)
     End Sub

@@ -75,6 +75,13 @@ Public Class MainTests
         Ui(Sub() main.cmbCats.SelectedIndex = 2)
         Assert.Equal({"Cartoon Time", "Kids Club"}, captionsOfTiles())
         Assert.Equal("Kids", main.lblTitle.Text)
+        ' Clicks that come while the tiles are built (the build lets events through) are not taken.
+        Open(main.pnlCats.Controls.OfType(Of Label)().First(Function(l) l.Text = "Sports"))
+        Open(main.pnlCats.Controls.OfType(Of Label)().First(Function(l) l.Text = "News"))
+        Click(main.bttVod)
+        Assert.Equal({"Sports One", "Football HD", "Tennis Live"}, captionsOfTiles())
+        Assert.Equal({"Sports One", "Football HD", "Tennis Live"}, Captions(main.pnlChannels))
+        Assert.Equal({"News", "Sports", "Kids"}, Captions(main.pnlCats))
     End Sub
 
     <Fact>
@@ -95,6 +102,23 @@ Public Class MainTests
         WaitUntil(Function() Not main.bgwLoadImages.IsBusy)
         Assert.All(Tiles(main), Sub(t) Assert.NotNull(t.Controls.OfType(Of PictureBox)().First().Image))
         Assert.Equal(downloads, RequestCount("/logos/live/"))
+        ' Another category picked while a logo of the last one still loads gets its own logos, and a
+        ' report of the earlier run that comes after the bar was set again keeps within the bar.
+        UsePortal(SlowPort)
+        SlowPortTaken.Reset()
+        Click(main.pnlCats.Controls(1))
+        Assert.True(SlowPortTaken.WaitOne(5000))
+        UsePortal(PortalPort)
+        Click(main.pnlCats.Controls(2))
+        WaitUntil(Function() Not main.PBar.Visible AndAlso Not main.bgwLoadImages.IsBusy, 10)
+        Assert.Equal("Kids", main.lblTitle.Text)
+        Assert.All(Tiles(main), Sub(t) Assert.NotNull(t.Controls.OfType(Of PictureBox)().First().Image))
+        Dim progress = GetType(frmMain).GetMethod("bgwLoadImages_ProgressChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Ui(Sub()
+               main.PBar.Value = main.PBar.Maximum
+               progress.Invoke(main, {main.bgwLoadImages, New ComponentModel.ProgressChangedEventArgs(1, Nothing)})
+           End Sub)
+        Assert.Equal(main.PBar.Maximum, main.PBar.Value)
     End Sub
 
     <Fact>
@@ -199,7 +223,7 @@ Public Class MainTests
     Public Sub SettingsShowTheAccountAndApplyTheChosenBackground()
         Dim main = EnterMain()
         Core.LastLoginMessage = "Valid until tomorrow"
-        Open(main.bttSettings)
+        Dim shown As IAsyncResult = Open(main.bttSettings)
         Dim settings = WaitForForm(Of frmSettings)()
         Assert.Equal(RegKey.PINCode, settings.lblPINCode.Text)
         Assert.Equal(Core.Serial_Number, settings.lblSerial.Text)
@@ -213,6 +237,12 @@ Public Class MainTests
         Assert.EndsWith("002.png", RegKey.BGImage)
         Assert.Equal(&H302010, Colour(settings.BackgroundImage))
         Assert.Equal(&H302010, Colour(main.BackgroundImage))
+        Ui(Sub() settings.Close())
+        ' Shown again, it lists each background once.
+        WaitUntil(Function() shown.IsCompleted)
+        Open(main.bttSettings)
+        settings = WaitForForm(Of frmSettings)()
+        Assert.Equal(2, settings.FlowLayoutPanel1.Controls.Count)
         Ui(Sub() settings.Close())
         RegKey.BGImage = ""
     End Sub
