@@ -147,9 +147,9 @@ Public Class frmActivate
         'Need to check network error here
         Dim result As String = Lists(0).ToString
 
-        ' The error is detected only by this exact text in the first list item. Any other first
-        ' item counts as a loaded channel list. Re-enabling the buttons lets the user retry.
-        If result = "Network Error. Please check your connection and try later." Then
+        ' GetList hands back an error (network, server, or an answer that is no channel list) as a
+        ' text in place of the category list. Re-enabling the buttons lets the user retry.
+        If TypeOf Lists(0) Is String Then
             lblMessage.Text = result
             bttEnter.Enabled = True
             bttReset.Enabled = True

@@ -346,6 +346,8 @@ Public Class frmMain
     End Sub
     Private Sub bttVod_Click(sender As Object, e As EventArgs) Handles bttVod.Click
         If DontChange Then Exit Sub
+        ' The movie catalogue comes after this window opens (bgwRun2), or an error text in its place.
+        If Lists2(0) Is Nothing OrElse TypeOf Lists2(0) Is String Then Exit Sub
         SessionPasswordDone = False
         ' Playback is stopped only when leaving live.
         If CurDiv = "LIVE" Then Player.Stop()

@@ -11,7 +11,7 @@ Public Module App
     Public Const PortalPort As Integer = 8652
     Public Const UpdatePortalPort As Integer = 8653
     Public Const DeadPort As Integer = 8659
-    ''' <summary>Takes each connection and closes it half a second later, answering nothing.</summary>
+    ''' <summary>Answers each request half a second late, with a text that is none of the portal's data.</summary>
     Public Const SlowPort As Integer = 8658
     Public ReadOnly SlowPortTaken As New AutoResetEvent(False)
     Public ReadOnly Requests As New List(Of String)
@@ -59,7 +59,13 @@ Public Module App
                                 SlowPortTaken.Set()
                                 ThreadPool.QueueUserWorkItem(Sub()
                                                                  Thread.Sleep(500)
-                                                                 client.Close()
+                                                                 Using client
+                                                                     Dim reader As New IO.StreamReader(client.GetStream())
+                                                                     Do Until reader.ReadLine() = ""
+                                                                     Loop
+                                                                     Dim answer As Byte() = Text.Encoding.ASCII.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Content-Length: 7" & vbCrLf & "Connection: close" & vbCrLf & vbCrLf & "Expired")
+                                                                     client.GetStream().Write(answer, 0, answer.Length)
+                                                                 End Using
                                                              End Sub)
                             Loop
                         End Sub) With {.IsBackground = True}.Start()

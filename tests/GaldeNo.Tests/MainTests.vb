@@ -33,6 +33,11 @@ Public Class MainTests
         WaitUntil(Function() Activate.lblMessage.Text = "Network Error. Please check your connection and try later.", 30)
         Assert.True(Activate.bttEnter.Enabled AndAlso Activate.bttReset.Enabled)
         Assert.Null(OpenForm(Of frmMain)())
+        UsePortal(SlowPort)
+        Ui(Sub() Activate.bttEnter.PerformClick())
+        WaitUntil(Function() Activate.lblMessage.Text = "Internal Error! Expired")
+        Assert.True(Activate.bttEnter.Enabled AndAlso Activate.bttReset.Enabled)
+        Assert.Null(OpenForm(Of frmMain)())
         UsePortal(PortalPort)
         Lists2 = New Object(1) {}
         Ui(Sub() Activate.bttEnter.PerformClick())
@@ -56,6 +61,12 @@ Public Class MainTests
     <Fact>
     Public Sub DivisionsShowTheirCategories()
         Dim main = EnterMain()
+        ' Before the movie catalogue has come, the VOD button is not taken.
+        Dim catalogue As Object() = Lists2
+        Lists2 = New Object(1) {}
+        Ui(Sub() main.bttVod.PerformClick())
+        Assert.Equal({"News", "Sports", "Kids"}, Captions(main.pnlCats))
+        Lists2 = catalogue
         Ui(Sub() main.bttVod.PerformClick())
         Assert.Equal({"Action", "Comedy"}, Captions(main.pnlCats))
         Assert.Equal({"Action", "Comedy"}, Ui(Function() main.cmbCats.Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToArray()))
