@@ -147,7 +147,7 @@ Public Module App
            End Sub)
         WaitUntil(Function() OpenForm(Of frmMain)() IsNot Nothing AndAlso Lists2(0) IsNot Nothing)
         Dim main As frmMain = OpenForm(Of frmMain)()
-        WaitUntil(Function() main.flpnlList.Controls.Count > 0 AndAlso Not main.bgwLoadImages.IsBusy)
+        WaitUntil(Function() main.flpnlList.Controls.Count > 0 AndAlso Not main.PBar.Visible AndAlso Not main.bgwLoadImages.IsBusy)
         Return main
     End Function
 

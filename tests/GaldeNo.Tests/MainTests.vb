@@ -87,9 +87,10 @@ Public Class MainTests
         Assert.Equal({"Cartoon Time", "Kids Club"}, captionsOfTiles())
         Assert.Equal("Kids", main.lblTitle.Text)
         ' Clicks that come while the tiles are built (the build lets events through) are not taken.
-        Open(main.pnlCats.Controls.OfType(Of Label)().First(Function(l) l.Text = "Sports"))
+        Dim building As IAsyncResult = Open(main.pnlCats.Controls.OfType(Of Label)().First(Function(l) l.Text = "Sports"))
         Open(main.pnlCats.Controls.OfType(Of Label)().First(Function(l) l.Text = "News"))
         Click(main.bttVod)
+        WaitUntil(Function() building.IsCompleted)
         Assert.Equal({"Sports One", "Football HD", "Tennis Live"}, captionsOfTiles())
         Assert.Equal({"Sports One", "Football HD", "Tennis Live"}, Captions(main.pnlChannels))
         Assert.Equal({"News", "Sports", "Kids"}, Captions(main.pnlCats))
