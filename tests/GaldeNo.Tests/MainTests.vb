@@ -252,10 +252,11 @@ Public Class MainTests
         Ui(Sub() settings.Close())
         ' Shown again, it lists each background once.
         WaitUntil(Function() shown.IsCompleted)
-        Open(main.bttSettings)
+        shown = Open(main.bttSettings)
         settings = WaitForForm(Of frmSettings)()
         Assert.Equal(2, settings.FlowLayoutPanel1.Controls.Count)
         Ui(Sub() settings.Close())
+        WaitUntil(Function() shown.IsCompleted)
         RegKey.BGImage = ""
     End Sub
 
