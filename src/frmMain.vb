@@ -87,10 +87,7 @@ Public Class frmMain
         pnlChannels.SuspendLayout()
         cmbCats.SuspendLayout()
         flpnlList.SuspendLayout()
-        ' Disposing takes a control out of its panel and lets its window handle go.
-        For Each Old As Control In pnlCats.Controls.Cast(Of Control).Concat(pnlChannels.Controls.Cast(Of Control)).Concat(flpnlList.Controls.Cast(Of Control)).ToArray()
-            Old.Dispose()
-        Next
+        DisposeChildren(pnlCats, pnlChannels, flpnlList)
         pnlCats.Controls.Clear()
         pnlChannels.Controls.Clear()
         flpnlList.Controls.Clear()
@@ -128,6 +125,14 @@ Public Class frmMain
         pnlChannels.ResumeLayout()
         cmbCats.ResumeLayout()
         flpnlList.ResumeLayout()
+    End Sub
+    ''' <summary>
+    ''' Disposes the controls in these panels, which takes them out and lets their window handles go.
+    ''' </summary>
+    Private Sub DisposeChildren(ParamArray Panels() As Control)
+        For Each Old As Control In Panels.SelectMany(Function(p) p.Controls.Cast(Of Control)).ToArray()
+            Old.Dispose()
+        Next
     End Sub
     Private Sub CatLink_Click(sender As Object, e As EventArgs)
         If DontChange Then Exit Sub
@@ -196,10 +201,7 @@ Public Class frmMain
         lstChanIDs.SuspendLayout()
         pnlChannels.SuspendLayout()
 
-        ' Disposing takes a control out of its panel and lets its window handle go.
-        For Each Old As Control In flpnlList.Controls.Cast(Of Control).Concat(pnlChannels.Controls.Cast(Of Control)).ToArray()
-            Old.Dispose()
-        Next
+        DisposeChildren(flpnlList, pnlChannels)
         flpnlList.Controls.Clear()
         lstChanIDs.Items.Clear()
         pnlChannels.Controls.Clear()
