@@ -109,7 +109,7 @@ Public Class frmActivate
 
     End Sub
 
-    Private Sub bgw_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwActivate.RunWorkerCompleted
+    Private Sub bgwActivate_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwActivate.RunWorkerCompleted
         Dim http As New clsHttpResponse
         http = e.Result
         ' Status "100" is the only success, and the PIN is saved only then. Any other status shows

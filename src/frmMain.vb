@@ -694,7 +694,7 @@ Public Class frmMain
         frmSettings.ShowDialog()
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles bttSound.Click
+    Private Sub bttSound_Click(sender As Object, e As EventArgs) Handles bttSound.Click
         SoundBar.Visible = Not SoundBar.Visible
 
         ' The volume bar is placed under the sound button and is placed again on every resize.

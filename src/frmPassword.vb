@@ -1,9 +1,9 @@
 Public Class frmPassword
-    Private Sub frmPlayer_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmPassword_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
     End Sub
     Public Property Password As String = ""
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles bttOk.Click
+    Private Sub bttOk_Click(sender As Object, e As EventArgs) Handles bttOk.Click
         ' Only the input is trimmed; the stored password is compared exactly.
         If txtPassword.Text.Trim = ThePassword Then
             ' Stays set for the rest of the process.

@@ -33,20 +33,20 @@ Public Class frmSettings
         Dim f As String
         For Each f In files
 
-            Dim Btn2 As New RadioButton
-            Btn2.AutoSize = False
-            Btn2.Size = New Size(120, 80)
-            Btn2.Text = ""
+            Dim Btn As New RadioButton
+            Btn.AutoSize = False
+            Btn.Size = New Size(120, 80)
+            Btn.Text = ""
 
-            Btn2.Appearance = Appearance.Button
-            Btn2.Tag = f
-            Btn2.BackgroundImage = Core.ImageFromFile(f)
+            Btn.Appearance = Appearance.Button
+            Btn.Tag = f
+            Btn.BackgroundImage = Core.ImageFromFile(f)
             ' Bound to Click, so it also runs when the selected button is pressed again.
-            AddHandler Btn2.Click, AddressOf Me.RadioButton1_CheckedChanged
-            FlowLayoutPanel1.Controls.Add(Btn2)
+            AddHandler Btn.Click, AddressOf Me.Background_Click
+            FlowLayoutPanel1.Controls.Add(Btn)
         Next
     End Sub
-    Private Sub ListBox1_SelectedIndexChanged_1(sender As Object, e As EventArgs) Handles ListBox1.SelectedIndexChanged
+    Private Sub ListBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListBox1.SelectedIndexChanged
         ' Index 0 is Account Info. Any other index, including -1, shows the picker.
         If ListBox1.SelectedIndex = 0 Then
             Panel1.Visible = True
@@ -57,7 +57,7 @@ Public Class frmSettings
         End If
     End Sub
 
-    Private Sub RadioButton1_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub Background_Click(sender As Object, e As EventArgs)
         Dim btn As RadioButton = DirectCast(sender, RadioButton)
         Dim a As String = CStr(btn.Tag)
         ' Saved first, so the choice persists even if a load below throws.
