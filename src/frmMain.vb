@@ -99,12 +99,12 @@ Public Class frmMain
 
         ' CurList(0) holds the categories and CurList(1) the items. cmbCats and lstCatIDs get
         ' entries at the same index for each category.
-        For Each CatWord As Object In CurList(0)
-            cmbCats.Items.Add(CatWord("caption"))
-            lstCatIDs.Items.Add(CatWord("id"))
+        For Each Category As Object In CurList(0)
+            cmbCats.Items.Add(Category("caption"))
+            lstCatIDs.Items.Add(Category("id"))
 
             Dim Link As New Label
-            Link.Text = CatWord("caption")
+            Link.Text = Category("caption")
             Link.TextAlign = ContentAlignment.MiddleCenter
             Link.ForeColor = Color.White
             Link.BackColor = Color.Transparent
@@ -114,7 +114,7 @@ Public Class frmMain
             Link.Height = 40
             Link.Anchor = AnchorStyles.None
             ' This format is parsed by CatLink_Click.
-            Link.Tag = "L, " & CatWord("id")
+            Link.Tag = "L, " & Category("id")
             pnlCats.Controls.Add(Link)
             AddHandler Link.Click, AddressOf CatLink_Click
             AddHandler Link.MouseLeave, AddressOf Link_MouseLeave
@@ -576,13 +576,13 @@ Public Class frmMain
             If bgwLoadImages.CancellationPending Then Exit For
             If TypeOf ctrl Is Panel Then
                 PictureDone = False
-                For Each Pan As Control In ctrl.Controls
-                    If TypeOf Pan Is PictureBox Then
+                For Each Child As Control In ctrl.Controls
+                    If TypeOf Child Is PictureBox Then
                         For Each Data In Items
                             If Data(CatTag)(0)(CatID) = RunCatID Then
-                                If Data("id") = Pan.Tag Then
+                                If Data("id") = Child.Tag Then
 
-                                    Call Core.LoadImage(Pan, Data(FieldTag), RunDiv, Data("id"), False)
+                                    Call Core.LoadImage(Child, Data(FieldTag), RunDiv, Data("id"), False)
                                     PictureDone = True
                                     bgwLoadImages.ReportProgress(1)
                                     Exit For
@@ -624,12 +624,12 @@ Public Class frmMain
         If DontChange Then Exit Sub
         ' Each label is compared by caption. The matching one is highlighted and opened as if it
         ' had been clicked.
-        For Each Pan As Label In pnlCats.Controls
-            If Pan.Text = Me.cmbCats.Text Then
-                Pan.BackColor = Color.Black
-                Call CatLink_Click(Pan, New EventArgs)
+        For Each Link As Label In pnlCats.Controls
+            If Link.Text = Me.cmbCats.Text Then
+                Link.BackColor = Color.Black
+                Call CatLink_Click(Link, New EventArgs)
             Else
-                Pan.BackColor = Color.Transparent
+                Link.BackColor = Color.Transparent
             End If
         Next
     End Sub
@@ -656,16 +656,16 @@ Public Class frmMain
     End Sub
 
     Private Sub Link_MouseEnter(sender As Object, e As EventArgs)
-        Dim Figure As Label = sender
+        Dim Link As Label = sender
         ' Black marks the selected label, so hover never overwrites it. Hovering a link also
         ' pauses auto-hide.
-        If Figure.BackColor <> Color.Black Then Figure.BackColor = Color.Chocolate
+        If Link.BackColor <> Color.Black Then Link.BackColor = Color.Chocolate
         Timer2.Enabled = False
     End Sub
 
     Private Sub Link_MouseLeave(sender As Object, e As EventArgs)
-        Dim Figure As Label = sender
-        If Figure.BackColor <> Color.Black Then Figure.BackColor = Color.Transparent
+        Dim Link As Label = sender
+        If Link.BackColor <> Color.Black Then Link.BackColor = Color.Transparent
         ' Auto-hide only restarts while something is playing.
         If Player.IsPlaying Then Timer2.Enabled = True
     End Sub

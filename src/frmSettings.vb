@@ -3,10 +3,10 @@ Public Class frmSettings
 
         ' With no stored choice the bundled 001.png is used. FromFile keeps the file locked while
         ' the image lives.
-        Dim a As String = RegKey.BGImage
+        Dim ImagePath As String = RegKey.BGImage
         Dim Shown As Image = Me.BackgroundImage
         If RegKey.BGImage <> "" Then
-            Me.BackgroundImage = Core.ImageFromFile(a)
+            Me.BackgroundImage = Core.ImageFromFile(ImagePath)
         Else
             Me.BackgroundImage = Core.ImageFromFile(Application.StartupPath & "\images\bg\001.png")
         End If
@@ -59,12 +59,12 @@ Public Class frmSettings
 
     Private Sub Background_Click(sender As Object, e As EventArgs)
         Dim btn As RadioButton = DirectCast(sender, RadioButton)
-        Dim a As String = CStr(btn.Tag)
+        Dim ImagePath As String = CStr(btn.Tag)
         ' Saved first, so the choice persists even if a load below throws.
-        RegKey.BGImage = a
+        RegKey.BGImage = ImagePath
         Dim Shown() As Image = {Me.BackgroundImage, frmMain.BackgroundImage}
-        Me.BackgroundImage = Core.ImageFromFile(a)
-        frmMain.BackgroundImage = Core.ImageFromFile(a)
+        Me.BackgroundImage = Core.ImageFromFile(ImagePath)
+        frmMain.BackgroundImage = Core.ImageFromFile(ImagePath)
         ' The images shown before are let go, with the files they keep locked.
         Shown(0).Dispose()
         Shown(1)?.Dispose()
