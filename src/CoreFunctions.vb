@@ -96,8 +96,7 @@ Public Class CoreFunctions
 
     Private Function getMD5(ByVal Source_STR As String) As String
         Using md5Hash As MD5 = MD5.Create()
-            Dim Target_STR As String = GetMd5Hash(md5Hash, Source_STR)
-            Return Target_STR
+            Return GetMd5Hash(md5Hash, Source_STR)
         End Using
     End Function
 
@@ -137,10 +136,10 @@ Public Class CoreFunctions
         Dim fso, d
         Dim sn As Integer
         fso = CreateObject("Scripting.FileSystemObject")
-        d = fso.GetDrive(fso.GetDriveName((Application.StartupPath)))
+        d = fso.GetDrive(fso.GetDriveName(Application.StartupPath))
 
         If CBool(d.IsReady) Then
-            sn = CInt((d.SerialNumber))
+            sn = CInt(d.SerialNumber)
         Else
             sn = -1
         End If
@@ -163,8 +162,7 @@ Public Class CoreFunctions
         Dim result As New clsHttpResponse
         Dim response As HttpWebResponse = Nothing
         Dim ResponseText As String = ""
-        Dim ErrorIteration As Integer = 0
-        ErrorIteration = 1
+        Dim ErrorIteration As Integer = 1
         Do
             Try
                 Dim request As HttpWebRequest = WebRequest.Create(Activate_URL)
@@ -200,7 +198,7 @@ Public Class CoreFunctions
         Catch ex As Exception
             result.Account = "0"
             result.Status = "0"
-            result.Message = "Internal Error! " & ResponseText.ToString
+            result.Message = "Internal Error! " & ResponseText
         End Try
         Return result
     End Function
@@ -209,8 +207,7 @@ Public Class CoreFunctions
         Dim result(1) As Object
         Dim response As HttpWebResponse = Nothing
         Dim ResponseText As String = ""
-        Dim ErrorIteration As Integer = 0
-        ErrorIteration = 1
+        Dim ErrorIteration As Integer = 1
         Do
             Try
                 Dim request As HttpWebRequest = WebRequest.Create(Run_URL)
@@ -248,7 +245,7 @@ Public Class CoreFunctions
                 result(0) = "Server Error (" & response.StatusCode & "): " & response.StatusDescription
             End If
         Catch ex As Exception
-            result(0) = "Internal Error! " & ResponseText.ToString
+            result(0) = "Internal Error! " & ResponseText
         End Try
         Return result
     End Function

@@ -110,8 +110,7 @@ Public Class frmActivate
     End Sub
 
     Private Sub bgwActivate_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwActivate.RunWorkerCompleted
-        Dim http As New clsHttpResponse
-        http = e.Result
+        Dim http As clsHttpResponse = e.Result
         ' Status "100" is the only success, and the PIN is saved only then. Any other status shows
         ' the service message and reopens PIN entry.
         If http.Status = "100" Then

@@ -185,15 +185,14 @@ Public Class frmMain
         Dim cntr As Integer = 0
         ' In VB the bound is the last index, so this array has NTags + 1 slots (NTags = 3 gives
         ' indices 0 to 3), and the loop below fills indices 0 to NTags - 1.
-        Dim Ctrl((NTags)) As Control
+        Dim Ctrl(NTags) As Control
 
         ' One extra step beyond the tile count. The check in the fill loop keeps Value from
         ' passing Maximum.
-        PBar.Maximum = (NTags + 1)
+        PBar.Maximum = NTags + 1
         PBar.Step = 1
         PBar.Value = 0
 
-        cntr = 0
         CurCatID = CatData(1).Trim
 
         flpnlList.SuspendLayout()
@@ -438,15 +437,11 @@ Public Class frmMain
             End If
         Next
 
-        Dim cntr As Integer = 0
-        Dim selCntr As Integer = 0
         ' Labels are matched by caption, so every label with the same caption is highlighted.
         For Each lb As Label In pnlChannels.Controls
             If lb.Text = CurChanName Then
-                selCntr = cntr
                 lb.BackColor = Color.Black
             End If
-            cntr = cntr + 1
         Next
 
 
@@ -638,7 +633,7 @@ Public Class frmMain
         If Player.Visible Then
             Player.Visible = False
             Player.Size = flpnlList.Size
-            Player.Location = New Point(flpnlList.Location)
+            Player.Location = flpnlList.Location
             pnlCats.Visible = True
             flpnlList.Visible = True
             pnlChannels.Visible = False
@@ -678,8 +673,7 @@ Public Class frmMain
     End Sub
 
     Private Sub bgwReLogin_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwReLogin.RunWorkerCompleted
-        Dim r As New clsHttpResponse
-        r = e.Result
+        Dim r As clsHttpResponse = e.Result
         Core.LastLoginMessage = r.Message
         ' Only status "100" keeps the session. Any other status stops playback, returns to
         ' activation and disposes this form.
